@@ -2,7 +2,7 @@
 ''' Provides general functions used for playing system sounds.
 ''' </summary>
 Public Class SystemSounds
-    Private Declare Ansi Function PlaySound Lib "winmm.dll" Alias "PlaySoundA" (ByRef lpszName As String, ByVal hModule As Integer, ByVal dwFlags As Integer) As Integer
+    Private Declare Ansi Function PlaySound Lib "winmm.dll" Alias "PlaySoundA" (ByVal lpszName As String, ByVal hModule As Integer, ByVal dwFlags As Integer) As Integer
 
     ''' <summary>
     ''' playSound enumeration. 

@@ -370,6 +370,9 @@ Public Class frmEditFavorites
     End Sub
 
     Private Sub lstFavorites_MouseDown(sender As Object, e As MouseEventArgs) Handles lstFavorites.MouseDown
+        If e.Button = MouseButtons.Right Then
+            conFavoriteOptions.Show(Cursor.Position)
+        End If
     End Sub
 
     Private Sub mnuDelete_Click(sender As Object, e As EventArgs) Handles mnuDelete.Click

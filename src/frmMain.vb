@@ -95,12 +95,11 @@ Public Class frmMain
 
     ' A timer has elapsed.
     Private Sub timerElapsed(currentTimer As TimerProperties)
-        ' The icon is shown only for the balloon call and hidden again straight after.
+        ' The icon is shown for the balloon and stays, so its double-click and menu can be used.
         ' ShowBalloonTip takes its timeout in milliseconds.
         NotifyIcon1.Visible = True
         NotifyIcon1.BalloonTipText = String.Format("The timer {0} has elapsed!", currentTimer.title)
         NotifyIcon1.ShowBalloonTip(5000)
-        NotifyIcon1.Visible = False
     End Sub
 
     ' Add a favorite with a specified name.

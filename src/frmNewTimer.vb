@@ -589,6 +589,10 @@ Public Class frmNewTimer
                 If e.Control Then
                     cbStopWatch.Checked = True
                 End If
+            Case Keys.I
+                If e.Control Then
+                    cbIntelliTimer.Checked = True
+                End If
             Case Keys.F5
                 ' F5 runs the same validation path as the Execute button.
                 executeTimer()

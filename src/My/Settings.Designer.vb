@@ -70,7 +70,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("538")>  _
         Public Property timerWidth() As Integer
             Get
                 Return CType(Me("timerWidth"),Integer)
@@ -82,7 +82,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("195")>  _
         Public Property timerHeight() As Integer
             Get
                 Return CType(Me("timerHeight"),Integer)

@@ -1,0 +1,157 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the tests' forms on one thread of their own, with the favorites file and My.Settings in a
+''' folder of their own, and answers the modal boxes that the program opens.
+''' </summary>
+Public Module UI
+    Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DeadLineIT.Tests." & Guid.NewGuid().ToString("N"))
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly answers As New Queue(Of Action(Of Form))
+    Private ReadOnly answered As New HashSet(Of Form)
+    Private unexpected As String
+    Private Declare Function dup Lib "libc" (fd As Integer) As Integer
+    Private Declare Function dup2 Lib "libc" (oldFd As Integer, newFd As Integer) As Integer
+    Private Declare Function close Lib "libc" (fd As Integer) As Integer
+
+    Sub New()
+        IO.Directory.CreateDirectory(Folder)
+        ' ApplicationData and LocalApplicationData follow these under Mono.
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Folder)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder)
+        Dim uiThread As New Thread(Sub()
+                                       For Each job In work.GetConsumingEnumerable()
+                                           job()
+                                       Next
+                                   End Sub)
+        uiThread.IsBackground = True
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.Start()
+    End Sub
+
+    Public ReadOnly Property FavoritesFile As String
+        Get
+            Return Folder & "\DeadLine-IT_favorites.xml"
+        End Get
+    End Property
+
+    ''' <summary>Runs a test's body on the forms' thread; a modal box it did not expect fails it.</summary>
+    Public Sub Run(body As Action)
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim
+            work.Add(Sub()
+                         Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
+                         AddHandler watch.Tick, AddressOf answerModalForms
+                         watch.Start()
+                         Try
+                             body()
+                             If unexpected IsNot Nothing Then Throw New Exception(unexpected)
+                         Catch ex As Exception
+                             failure = ex
+                         Finally
+                             For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                                 f.Close()
+                             Next
+                             watch.Dispose()
+                             answers.Clear()
+                             answered.Clear()
+                             unexpected = Nothing
+                             done.Set()
+                         End Try
+                     End Sub)
+            If Not done.Wait(120000) Then Throw New TimeoutException("The forms' thread did not finish the test.")
+        End Using
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>The next modal box that opens is handed to answer, which closes it.</summary>
+    Public Sub Expect(answer As Action(Of Form))
+        answers.Enqueue(answer)
+    End Sub
+
+    ''' <summary>The next modal box closes with result; its caption goes to captions.</summary>
+    Public Sub Expect(result As DialogResult, Optional captions As List(Of String) = Nothing)
+        Expect(Sub(f)
+                   captions?.Add(f.Text)
+                   f.DialogResult = result
+               End Sub)
+    End Sub
+
+    ''' <summary>The next InputBox gets text and OK.</summary>
+    Public Sub ExpectInput(text As String)
+        Expect(Sub(f)
+                   Controls(Of TextBox)(f).First().Text = text
+                   Controls(Of Button)(f).First(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text.Replace("&", "") = "OK").PerformClick()
+               End Sub)
+    End Sub
+
+    Public ReadOnly Property Pending As Integer
+        Get
+            Return answers.Count
+        End Get
+    End Property
+
+    Private Sub answerModalForms(sender As Object, e As EventArgs)
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not answered.Contains(x)).ToList()
+            answered.Add(f)
+            If answers.Count = 0 Then
+                unexpected = If(unexpected, "Unexpected box: " & f.Text)
+                f.DialogResult = DialogResult.Cancel
+            Else
+                Try
+                    answers.Dequeue()(f)
+                Catch ex As Exception
+                    unexpected = If(unexpected, ex.ToString())
+                End Try
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Lets the forms work for the given time.</summary>
+    Public Sub Pump(milliseconds As Integer)
+        Dim until = Date.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Date.Now < until
+    End Sub
+
+    ''' <summary>All controls of type T on a control, at every depth.</summary>
+    Public Function Controls(Of T As Control)(parent As Control) As IEnumerable(Of T)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) (New Control() {c}).Concat(Controls(Of Control)(c))).OfType(Of T)()
+    End Function
+
+    ''' <summary>Calls a member that the program reaches only through an event or a private call.</summary>
+    Public Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
+        Dim type = target.GetType()
+        Do
+            Dim method = type.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If method IsNot Nothing Then Return method.Invoke(target, args)
+            type = type.BaseType
+        Loop
+    End Function
+
+    ''' <summary>A key pressed in a form, which sees it first (KeyPreview).</summary>
+    Public Sub Press(target As Control, key As Keys)
+        Invoke(target, "OnKeyDown", New KeyEventArgs(key))
+    End Sub
+
+    ''' <summary>What the native code writes to standard error while body runs.</summary>
+    Public Function NativeErrors(body As Action) As String
+        Dim file = IO.Path.Combine(Folder, "stderr.txt")
+        Using output = IO.File.Create(file)
+            Dim saved = dup(2)
+            dup2(output.SafeFileHandle.DangerousGetHandle().ToInt32(), 2)
+            Try
+                body()
+            Finally
+                dup2(saved, 2)
+                close(saved)
+            End Try
+        End Using
+        Return IO.File.ReadAllText(file)
+    End Function
+End Module
