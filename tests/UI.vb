@@ -101,11 +101,15 @@ Public Module UI
                 unexpected = If(unexpected, "Unexpected box: " & f.Text)
                 f.DialogResult = DialogResult.Cancel
             Else
-                Try
-                    answers.Dequeue()(f)
-                Catch ex As Exception
-                    unexpected = If(unexpected, ex.ToString())
-                End Try
+                ' The answer runs from the message loop, after this tick, so that it may open a box in turn.
+                Dim answer = answers.Dequeue()
+                f.BeginInvoke(Sub()
+                                  Try
+                                      answer(f)
+                                  Catch ex As Exception
+                                      unexpected = If(unexpected, ex.ToString())
+                                  End Try
+                              End Sub)
             End If
         Next
     End Sub
