@@ -43,25 +43,28 @@ Public Module UI
         Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim
             work.Add(Sub()
-                         Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
-                         AddHandler watch.Tick, AddressOf answerModalForms
-                         watch.Start()
-                         Try
-                             body()
-                             If unexpected IsNot Nothing Then Throw New Exception(unexpected)
-                         Catch ex As Exception
-                             failure = ex
-                         Finally
-                             For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-                                 f.Close()
-                             Next
-                             watch.Dispose()
-                             answers.Clear()
-                             answered.Clear()
-                             unexpected = Nothing
-                             done.Set()
-                         End Try
-                     End Sub)
+                ' Takes out a quit message that Application.Exit of an earlier test left, which
+                ' would end the next modal loop at once.
+                Application.DoEvents()
+                Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler watch.Tick, AddressOf answerModalForms
+                watch.Start()
+                Try
+                    body()
+                    If unexpected IsNot Nothing Then Throw New Exception(unexpected)
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                        f.Close()
+                    Next
+                    watch.Dispose()
+                    answers.Clear()
+                    answered.Clear()
+                    unexpected = Nothing
+                    done.Set()
+                End Try
+            End Sub)
             If Not done.Wait(120000) Then Throw New TimeoutException("The forms' thread did not finish the test.")
         End Using
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
