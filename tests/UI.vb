@@ -11,7 +11,7 @@ Public Module UI
     Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DeadLineIT.Tests." & Guid.NewGuid().ToString("N"))
     Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
     Private ReadOnly answers As New Queue(Of Action(Of Form))
-    Private ReadOnly answered As New HashSet(Of Form)
+    Private ReadOnly answered As New Dictionary(Of Form, Date)
     Private unexpected As String
     Private Declare Function dup Lib "libc" (fd As Integer) As Integer
     Private Declare Function dup2 Lib "libc" (oldFd As Integer, newFd As Integer) As Integer
@@ -53,7 +53,7 @@ Public Module UI
                     body()
                     If unexpected IsNot Nothing Then Throw New Exception(unexpected)
                 Catch ex As Exception
-                    failure = ex
+                    failure = If(unexpected Is Nothing, ex, New Exception(unexpected, ex))
                 Finally
                     For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
                         f.Close()
@@ -91,17 +91,27 @@ Public Module UI
                End Sub)
     End Sub
 
-    Public ReadOnly Property Pending As Integer
-        Get
-            Return answers.Count
-        End Get
-    End Property
+    ''' <summary>The next save dialog saves to path.</summary>
+    Public Sub ExpectSave(path As String)
+        Expect(Sub(f)
+                   Controls(Of ComboBox)(f).First(Function(c) c.GetType() = GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   Controls(Of Button)(f).First(Function(b) b.Text = "Save").PerformClick()
+               End Sub)
+    End Sub
 
     Private Sub answerModalForms(sender As Object, e As EventArgs)
-        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not answered.Contains(x)).ToList()
-            answered.Add(f)
+        ' A box still open five seconds after its answer has run is closed, so that no test hangs.
+        For Each f In answered.Where(Function(a) a.Key.Visible AndAlso a.Value < Date.Now.AddSeconds(-5)).Select(Function(a) a.Key).ToList()
+            unexpected = If(unexpected, "The answer did not close the box: " & f.Text)
+            answered(f) = Date.MaxValue
+            f.DialogResult = DialogResult.Cancel
+        Next
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not answered.ContainsKey(x)).ToList()
+            answered.Add(f, Date.MaxValue)
+            AddHandler f.VisibleChanged, AddressOf forgetClosedForm
             If answers.Count = 0 Then
                 unexpected = If(unexpected, "Unexpected box: " & f.Text)
+                answered(f) = Date.Now
                 f.DialogResult = DialogResult.Cancel
             Else
                 ' The answer runs from the message loop, after this tick, so that it may open a box in turn.
@@ -112,9 +122,19 @@ Public Module UI
                                   Catch ex As Exception
                                       unexpected = If(unexpected, ex.ToString())
                                   End Try
+                                  If answered.ContainsKey(f) Then answered(f) = Date.Now
                               End Sub)
             End If
         Next
+    End Sub
+
+    ''' <summary>A box that closed may open again, as a dialog that is shown twice.</summary>
+    Private Sub forgetClosedForm(sender As Object, e As EventArgs)
+        Dim f = DirectCast(sender, Form)
+        If Not f.Visible Then
+            RemoveHandler f.VisibleChanged, AddressOf forgetClosedForm
+            answered.Remove(f)
+        End If
     End Sub
 
     ''' <summary>Lets the forms work for the given time.</summary>
