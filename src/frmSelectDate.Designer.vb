@@ -29,6 +29,7 @@ Partial Class frmSelectDate
         '
         'calDate
         '
+        Me.calDate.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.calDate.Location = New System.Drawing.Point(9, 9)
         Me.calDate.MaxSelectionCount = 1
         Me.calDate.Name = "calDate"
