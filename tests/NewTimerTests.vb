@@ -57,7 +57,10 @@ Public Class NewTimerTests
     <Fact>
     Public Sub CtrlSMakesAStopwatch()
         Run(Sub()
-                Dim properties = Execute(Sub(d) Press(d, Keys.Control Or Keys.S))
+                Dim properties = Execute(Sub(d)
+                                             d.cbTimer.Checked = True
+                                             Press(d, Keys.Control Or Keys.S)
+                                         End Sub)
                 Assert.True(properties.isStopWatch)
                 Assert.Equal("Stopwatch", properties.getFavoriteType())
             End Sub)
@@ -67,6 +70,7 @@ Public Class NewTimerTests
     Public Sub IntelliTimerTakesATypedDateAndTime()
         Run(Sub()
                 Dim properties = Execute(Sub(d)
+                                             d.cbTimer.Checked = True
                                              Press(d, Keys.Control Or Keys.I)
                                              d.inpIntelliDate.Text = "25/12/2027"
                                              d.inpIntelliTime.Text = "18:30"
