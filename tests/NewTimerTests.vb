@@ -22,29 +22,22 @@ Public Class NewTimerTests
                        End Sub)
     End Function
 
+    Private Shared Function CustomTime(format As frmNewTimer.timerFormat, text As String) As Integer
+        Return Countdown(Sub(d)
+                             d.cmbFormat.SelectedIndex = format
+                             d.optCustomTime.Checked = True
+                             d.inpCustomTime.Text = text
+                         End Sub).interval
+    End Function
+
     <Fact>
     Public Sub CountdownGetsTheIntervalOfEachKindOfChoice()
         Run(Sub()
                 Assert.Equal(180, Countdown(Sub(d) d.opt3min.Checked = True).interval)
-                Assert.Equal(90, Countdown(Sub(d)
-                                               d.optCustomTime.Checked = True
-                                               d.inpCustomTime.Text = "90"
-                                           End Sub).interval)
-                Assert.Equal(120, Countdown(Sub(d)
-                                                d.cmbFormat.SelectedIndex = 1
-                                                d.optCustomTime.Checked = True
-                                                d.inpCustomTime.Text = "2"
-                                            End Sub).interval)
-                Assert.Equal(5400, Countdown(Sub(d)
-                                                 d.cmbFormat.SelectedIndex = 2
-                                                 d.optCustomTime.Checked = True
-                                                 d.inpCustomTime.Text = "01:30"
-                                             End Sub).interval)
-                Assert.Equal(3725, Countdown(Sub(d)
-                                                 d.cmbFormat.SelectedIndex = 2
-                                                 d.optCustomTime.Checked = True
-                                                 d.inpCustomTime.Text = "01:02:05"
-                                             End Sub).interval)
+                Assert.Equal(90, CustomTime(frmNewTimer.timerFormat.SECONDS, "90"))
+                Assert.Equal(120, CustomTime(frmNewTimer.timerFormat.MINUTES, "2"))
+                Assert.Equal(5400, CustomTime(frmNewTimer.timerFormat.HH_MM_SS, "01:30"))
+                Assert.Equal(3725, CustomTime(frmNewTimer.timerFormat.HH_MM_SS, "01:02:05"))
                 Dim toTime = Countdown(Sub(d)
                                            d.optToTimeOfDay.Checked = True
                                            d.inpToTimeOfDay.Text = "14:30"
