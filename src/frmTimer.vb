@@ -386,6 +386,11 @@ Public Class frmTimer
         End Select
     End Sub
 
+    Private Sub frmTimer_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+        ' Under Mono the focused button clicks on the release of Space unless the form consumes it too.
+        If e.KeyCode = Keys.Space AndAlso properties.isStopWatch Then e.Handled = True
+    End Sub
+
     Private Sub lblFavorites_MouseHover(sender As Object, e As EventArgs) Handles lblFavorites.MouseHover
 
     End Sub

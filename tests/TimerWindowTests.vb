@@ -139,6 +139,17 @@ Public Class TimerWindowTests
     End Sub
 
     <Fact>
+    Public Sub SpaceOnTheFocusedPauseButtonPausesAndResumesTheStopwatchOnce()
+        Run(Sub()
+                Dim watch = OpenTimer(StartMain(), Sub(d) d.cbStopWatch.Checked = True)
+                Type(watch.cmdStartStopRestart, Keys.Space)
+                Assert.Equal("Resume", watch.cmdStartStopRestart.Text)
+                Type(watch.cmdStartStopRestart, Keys.Space)
+                Assert.Equal("Pause", watch.cmdStartStopRestart.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub IntelliTimerCountsTheDaysUntilAFutureDateAndSinceAPastOne()
         Run(Sub()
                 Dim main = StartMain()

@@ -166,6 +166,13 @@ Public Module UI
         Invoke(target, "OnKeyDown", New KeyEventArgs(key))
     End Sub
 
+    ''' <summary>A key pressed and released on a control as Mono delivers it: its messages go through the form's key handling.</summary>
+    Public Sub Type(target As Control, key As Keys)
+        For Each message In {&H100, &H101}
+            Invoke(target, "WndProc", Windows.Forms.Message.Create(target.Handle, message, New IntPtr(key), IntPtr.Zero))
+        Next
+    End Sub
+
     ''' <summary>What the native code writes to standard error while body runs.</summary>
     Public Function NativeErrors(body As Action) As String
         Dim file = IO.Path.Combine(Folder, "stderr.txt")
