@@ -343,6 +343,13 @@ Public Class frmTimer
         End If
     End Sub
 
+    Private Sub frmTimer_MouseCaptureChanged(sender As Object, e As EventArgs) Handles Me.MouseCaptureChanged
+        ' Mono raises no ResizeEnd for an MDI child: its drag ends with this event, and the new size
+        ' is applied right after it.
+        Dim sizeBefore As Size = Me.Size
+        BeginInvoke(New MethodInvoker(Sub() If Me.Size <> sizeBefore Then frmTimer_ResizeEnd(sender, e)))
+    End Sub
+
     Private Sub frmTimer_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Setting the size raises Resize, which runs doLayout.
         Me.Height = My.Settings.timerHeight

@@ -150,6 +150,28 @@ Public Class TimerWindowTests
     End Sub
 
     <Fact>
+    Public Sub TheSizeADragEndsWithComesBackInTheNextWindowButATiledOneDoesNot()
+        Dim kept = {Global.DeadLineIT.My.Settings.timerWidth, Global.DeadLineIT.My.Settings.timerHeight}
+        Run(Sub()
+                Try
+                    Dim main = StartMain()
+                    Dim timer = OpenTimer(main, Custom(600))
+                    ' Mono ends the drag of a timer window by releasing its mouse capture, then sets the new size.
+                    timer.Capture = True
+                    timer.Capture = False
+                    timer.Size = New Drawing.Size(600, 220)
+                    Pump(100)
+                    main.TileVerticalToolStripMenuItem.PerformClick()
+                    Pump(100)
+                    Assert.Equal(New Drawing.Size(600, 220), OpenTimer(main, Custom(600)).Size)
+                Finally
+                    Global.DeadLineIT.My.Settings.timerWidth = kept(0)
+                    Global.DeadLineIT.My.Settings.timerHeight = kept(1)
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub IntelliTimerCountsTheDaysUntilAFutureDateAndSinceAPastOne()
         Run(Sub()
                 Dim main = StartMain()
