@@ -182,6 +182,8 @@ Public Class frmTimer
         cmdReset.Top = Me.ClientSize.Height - cmdStartStopRestart.Height - StatusStrip1.Height - 2
 
         lblEmpty.Width = StatusStrip1.ClientSize.Width - lblLegend.Width - lblFavorites.Width - 20
+        ' Mono lays the strip out again only when asked; otherwise lblFavorites may stay out of sight.
+        StatusStrip1.PerformLayout()
     End Sub
 
     ''' <summary>

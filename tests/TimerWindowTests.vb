@@ -150,6 +150,14 @@ Public Class TimerWindowTests
     End Sub
 
     <Fact>
+    Public Sub AStopwatchShowsItsAddAsFavoriteLinkWhenItOpens()
+        Run(Sub()
+                Dim watch = OpenTimer(StartMain(), Sub(d) d.cbStopWatch.Checked = True)
+                Assert.True(watch.StatusStrip1.DisplayRectangle.Contains(watch.lblFavorites.Bounds), watch.lblFavorites.Bounds.ToString())
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheSizeADragEndsWithComesBackInTheNextWindowButATiledOneDoesNot()
         Dim kept = {Global.DeadLineIT.My.Settings.timerWidth, Global.DeadLineIT.My.Settings.timerHeight}
         Run(Sub()
