@@ -352,6 +352,16 @@ Public Class frmTimer
         BeginInvoke(New MethodInvoker(Sub() If Me.Size <> sizeBefore Then frmTimer_ResizeEnd(sender, e)))
     End Sub
 
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        ' Mono's status strip grip asks an MDI child to size from its bottom right corner (&HA1, &H11)
+        ' without a point, which sizes it from its top left; the point given here is that corner.
+        If m.Msg = &HA1 AndAlso m.WParam.ToInt32() = &H11 AndAlso m.LParam = IntPtr.Zero AndAlso IsMdiChild Then
+            Dim corner As Point = Parent.PointToScreen(New Point(Right - 1, Bottom - 1))
+            m.LParam = New IntPtr((corner.Y << 16) Or (corner.X And &HFFFF))
+        End If
+        MyBase.WndProc(m)
+    End Sub
+
     Private Sub frmTimer_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Setting the size raises Resize, which runs doLayout.
         Me.Height = My.Settings.timerHeight

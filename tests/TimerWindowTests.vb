@@ -159,19 +159,28 @@ Public Class TimerWindowTests
 
     <Fact>
     Public Sub TheSizeADragEndsWithComesBackInTheNextWindowButATiledOneDoesNot()
-        Dim kept = {Global.DeadLineIT.My.Settings.timerWidth, Global.DeadLineIT.My.Settings.timerHeight}
         Run(Sub()
+                Dim kept = {Global.DeadLineIT.My.Settings.timerWidth, Global.DeadLineIT.My.Settings.timerHeight}
                 Try
                     Dim main = StartMain()
                     Dim timer = OpenTimer(main, Custom(600))
-                    ' Mono ends the drag of a timer window by releasing its mouse capture, then sets the new size.
-                    timer.Capture = True
-                    timer.Capture = False
-                    timer.Size = New Drawing.Size(600, 220)
+                    ' The window is dragged by its status strip's grip, as Mono delivers that drag: its bottom right
+                    ' corner follows the pointer.
+                    Dim origin = timer.Location
+                    Dim grip = Drawing.Point.Add(timer.StatusStrip1.SizeGripBounds.Location, New Drawing.Size(5, 5))
+                    Cursor.Position = timer.StatusStrip1.PointToScreen(grip)
+                    Invoke(timer.StatusStrip1, "WndProc", Windows.Forms.Message.Create(timer.StatusStrip1.Handle, &H201, New IntPtr(1), New IntPtr(grip.Y << 16 Or grip.X)))
+                    Cursor.Position += New Drawing.Size(20, 30)
+                    For Each message In {&H200, &H202}
+                        Invoke(timer, "WndProc", Windows.Forms.Message.Create(timer.Handle, message, IntPtr.Zero, IntPtr.Zero))
+                    Next
                     Pump(100)
+                    Dim corner = timer.Parent.PointToClient(Cursor.Position)
+                    Dim dragged = Drawing.Rectangle.FromLTRB(origin.X, origin.Y, corner.X, corner.Y)
+                    Assert.Equal(dragged, timer.Bounds)
                     main.TileVerticalToolStripMenuItem.PerformClick()
                     Pump(100)
-                    Assert.Equal(New Drawing.Size(600, 220), OpenTimer(main, Custom(600)).Size)
+                    Assert.Equal(dragged.Size, OpenTimer(main, Custom(600)).Size)
                 Finally
                     Global.DeadLineIT.My.Settings.timerWidth = kept(0)
                     Global.DeadLineIT.My.Settings.timerHeight = kept(1)
