@@ -416,12 +416,13 @@ Public Class frmNewTimer
 
     Private Function tryParseIntelliDate(dateInput As String, ByRef endTime As Date) As Boolean
 
-        ' The pattern accepts D/M/YYYY with years 1900 to 2099 and surrounding spaces. IsDate then
-        ' rejects impossible days such as 31/02 and applies the current culture's date order.
-        Dim isValid As Boolean = Regex.IsMatch(dateInput, "^\s*(3[01]|[12][0-9]|0?[1-9])\/(1[012]|0?[1-9])\/((?:19|20)\d{2})\s*$") AndAlso IsDate(dateInput)
+        ' The pattern accepts D/M/YYYY with years 1900 to 2099 and surrounding spaces. TryParseExact
+        ' then rejects impossible days such as 31/02 and reads day/month/year in any culture.
+        Dim parsed As Date
+        Dim isValid As Boolean = Regex.IsMatch(dateInput, "^\s*(3[01]|[12][0-9]|0?[1-9])\/(1[012]|0?[1-9])\/((?:19|20)\d{2})\s*$") AndAlso Date.TryParseExact(dateInput, "d/M/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces, parsed)
 
         If isValid Then
-            endTime = DateTime.Parse(inpIntelliDate.Text).Date
+            endTime = parsed
         End If
 
         Return isValid
@@ -805,9 +806,8 @@ Public Class frmNewTimer
         ' Using disposes the picker after it closes.
         Using dateSelector As New frmSelectDate(inpIntelliDate.Text)
             If dateSelector.ShowDialog = DialogResult.OK Then
-                ' ToShortDateString follows the current culture, while tryParseIntelliDate accepts
-                ' only day/month/year with slashes.
-                inpIntelliDate.Text = dateSelector.selectedDate.ToShortDateString
+                ' Written as day/month/year with slashes, the only form tryParseIntelliDate accepts.
+                inpIntelliDate.Text = dateSelector.selectedDate.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
                 inpIntelliTime.SelectAll()
                 inpIntelliTime.Select()
             End If

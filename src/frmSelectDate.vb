@@ -10,11 +10,11 @@ Public Class frmSelectDate
     End Property
 
     ''' <summary>
-    ''' The calendar opens on the date in dateText when it parses, and on today otherwise.
+    ''' The calendar opens on the date in dateText when it parses as day/month/year, and on today otherwise.
     ''' </summary>
     Public Sub New(dateText As String)
         InitializeComponent()
         Dim startDate As Date
-        If Date.TryParse(dateText, startDate) Then calDate.SetDate(startDate)
+        If Date.TryParseExact(dateText, "d/M/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces, startDate) Then calDate.SetDate(startDate)
     End Sub
 End Class

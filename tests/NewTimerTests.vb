@@ -76,6 +76,8 @@ Public Class NewTimerTests
     <Fact>
     Public Sub IntelliTimerTakesTheDateChosenInTheCalendar()
         Run(Sub()
+                ' The date reads day/month/year whatever the culture's own order.
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                 Dim opened As Date
                 Dim properties = Execute(Sub(d)
                                              d.cbIntelliTimer.Checked = True

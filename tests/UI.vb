@@ -46,6 +46,7 @@ Public Module UI
                 ' Takes out a quit message that Application.Exit of an earlier test left, which
                 ' would end the next modal loop at once.
                 Application.DoEvents()
+                Dim culture = Thread.CurrentThread.CurrentCulture
                 Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
                 AddHandler watch.Tick, AddressOf answerModalForms
                 watch.Start()
@@ -62,6 +63,7 @@ Public Module UI
                     answers.Clear()
                     answered.Clear()
                     unexpected = Nothing
+                    Thread.CurrentThread.CurrentCulture = culture
                     done.Set()
                 End Try
             End Sub)
