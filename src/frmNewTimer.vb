@@ -79,7 +79,7 @@ Public Class frmNewTimer
         loadSounds()
         assignKeyDownEvents()
         loadSettings()
-        setFocusHandlers(New RadioButton() {opt1min, opt3min, opt5min, opt10min, optCustomTime, optToTimeOfDay})
+        setFocusHandlers(New RadioButton() {opt1min, opt3min, opt5min, opt10min, opt15min, optCustomTime, optToTimeOfDay})
     End Sub
 
 
