@@ -94,7 +94,7 @@ Public Class frmTimer
         End If
         Select Case properties.secondFormat
             Case frmNewTimer.timerFormat.HH_MM_SS
-                num = String.Format(getFormat(properties.secondFormat), currentTime.Hours, currentTime.Minutes, currentTime.Seconds, currentTime.Milliseconds)
+                num = String.Format(getFormat(properties.secondFormat), Fix(currentTime.TotalHours), currentTime.Minutes, currentTime.Seconds, currentTime.Milliseconds)
                 lblRemainingTime.Text = appendIfLengthMatches(num, fmt & "{0}")
             Case frmNewTimer.timerFormat.MINUTES
                 If properties.showFractional Then
