@@ -57,6 +57,7 @@ Public Class SystemSounds
         Dim appsnames() As String = hkapp.GetSubKeyNames
         For Each name In appsnames
             Dim result As String = ""
+            If hkapp IsNot Nothing Then hkapp.Close()
             hkapp = hkcu.OpenSubKey("AppEvents\Schemes\Apps\" & name)
             Try
                 ' The unnamed default value identifies the application. Keys without one throw
@@ -70,6 +71,7 @@ Public Class SystemSounds
             If result = "Windows" Then
                 Dim resultNames As String() = hkapp.GetSubKeyNames
                 For Each resultRecord In resultNames
+                    If hkapp IsNot Nothing Then hkapp.Close()
                     hkapp = hkcu.OpenSubKey("AppEvents\EventLabels\" & resultRecord)
                     Try
                         Dim tmpValue As String = resultRecord
@@ -80,7 +82,7 @@ Public Class SystemSounds
                 Next
             End If
         Next
-        hkapp.Close()
+        If hkapp IsNot Nothing Then hkapp.Close()
         hkcu.Close()
         Return sounds
     End Function
