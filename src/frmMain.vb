@@ -9,8 +9,7 @@ Public Class frmMain
     ' Creates a fixed set of items in the favorites menu which will not disappear
     ' when the number of favorites drops to zero.
     Private Sub createFixedFavorites()
-        Dim _ManageFavorites As New ToolStripMenuItem()
-        _ManageFavorites = New ToolStripMenuItem("Manage Favorites")
+        Dim _ManageFavorites As New ToolStripMenuItem("Manage Favorites")
         AddHandler _ManageFavorites.Click, AddressOf ToolStripFavoriteManager_Click
         mnuFavorites.DropDownItems.Add(_ManageFavorites)
         mnuFavorites.DropDownItems.Add(New ToolStripSeparator)
@@ -28,8 +27,7 @@ Public Class frmMain
 
         ' Add a new menu item for each member of the favoriteTimers list.
         For Each favorite As TimerProperties In favoriteTimers
-            Dim tsMenuItem As New ToolStripMenuItem()
-            tsMenuItem = New ToolStripMenuItem(favorite.favoriteName)
+            Dim tsMenuItem As New ToolStripMenuItem(favorite.favoriteName)
             tsMenuItem.Tag = favorite
             AddHandler tsMenuItem.Click, AddressOf FavoriteMenuItem_Click
             mnuFavorites.DropDownItems.Add(tsMenuItem)
