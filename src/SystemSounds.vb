@@ -74,8 +74,7 @@ Public Class SystemSounds
                     If hkapp IsNot Nothing Then hkapp.Close()
                     hkapp = hkcu.OpenSubKey("AppEvents\EventLabels\" & resultRecord)
                     Try
-                        Dim tmpValue As String = resultRecord
-                        sounds.Add(tmpValue)
+                        sounds.Add(resultRecord)
                     Catch ex As Exception
 
                     End Try
