@@ -97,11 +97,9 @@ Public Class frmNewTimer
 
     'Used to get the index of a control in the Tab order array
     Private Function getIndexInArray(control As Control) As Integer
-        Dim result As Integer
         For i = 0 To tabOrder.Count - 1
             If (Object.ReferenceEquals(control, tabOrder(i))) Then
-                result = i
-                Return result
+                Return i
             End If
         Next
         Return -1
