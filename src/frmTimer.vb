@@ -278,9 +278,9 @@ Public Class frmTimer
         ' the time until it, and both appear as positive values.
         Dim intelliDate As New Date(properties.intelliTimerDate)
         If DateDiff("s", Now, intelliDate) < 0 Then
-            lblRemainingTime.Text = Str(DateDiff("d", CDate(intelliDate), CDate(Now))) & " days " & Format(DateDiff("h", CDate(intelliDate), CDate(Now)) Mod 24, "00") & ":" & Format(DateDiff("n", CDate(intelliDate), CDate(Now)) Mod 60, "00") & ":" & Format(DateDiff("s", CDate(intelliDate), CDate(Now)) Mod 60, "00")
+            lblRemainingTime.Text = Str(DateDiff("d", intelliDate, Now)) & " days " & Format(DateDiff("h", intelliDate, Now) Mod 24, "00") & ":" & Format(DateDiff("n", intelliDate, Now) Mod 60, "00") & ":" & Format(DateDiff("s", intelliDate, Now) Mod 60, "00")
         Else
-            lblRemainingTime.Text = Str(DateDiff("d", CDate(Now), CDate(intelliDate))) & " days " & Format(DateDiff("h", CDate(Now), CDate(intelliDate)) Mod 24, "00") & ":" & Format(DateDiff("n", CDate(Now), CDate(intelliDate)) Mod 60, "00") & ":" & Format(DateDiff("s", CDate(Now), CDate(intelliDate)) Mod 60, "00")
+            lblRemainingTime.Text = Str(DateDiff("d", Now, intelliDate)) & " days " & Format(DateDiff("h", Now, intelliDate) Mod 24, "00") & ":" & Format(DateDiff("n", Now, intelliDate) Mod 60, "00") & ":" & Format(DateDiff("s", Now, intelliDate) Mod 60, "00")
         End If
     End Sub
 
