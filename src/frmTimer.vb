@@ -455,7 +455,7 @@ Public Class frmTimer
         properties.secondFormat = frmNewTimer.timerFormat.MINUTES
     End Sub
 
-    Private Sub mnShowAsHHMMSS_Click(sender As Object, e As EventArgs) Handles mnuShowAsHHMMSS.Click
+    Private Sub mnuShowAsHHMMSS_Click(sender As Object, e As EventArgs) Handles mnuShowAsHHMMSS.Click
         properties.secondFormat = frmNewTimer.timerFormat.HH_MM_SS
     End Sub
 
